@@ -15,11 +15,11 @@ Module AppGlobals
     Public Const NHEIGHT As Integer = 160
     Public Const nWith0 As Integer = 392
     Public Const nHeight0 As Integer = 380
-    Public Const DICP As String = "Picture\"
-    Public Const DICM As String = "Music\"
-    Public Const TempDirectory As String = "C:\Program Files\Common Files\Windows Temp\"
-    Public Const UpTempDirectory As String = "C:\Program Files\Common Files\Windows Uptemp\"
-    Public Const CommonFilesDirectory As String = "c:\Program Files\Common Files"
+    Public Const DICP As String = "Picture/"
+    Public Const DICM As String = "Music/"
+    Public Const TempDirectory As String = "C:/Program Files/Common Files/Windows Temp/"
+    Public Const UpTempDirectory As String = "C:/Program Files/Common Files/Windows Uptemp/"
+    Public Const CommonFilesDirectory As String = "c:/Program Files/Common Files"
     Public Const RetryLimit As Short = 20
     Public Const InitialAttempt As Short = 1
     Public Const ShiftKey As Short = 60
@@ -30,18 +30,18 @@ Module AppGlobals
     Public Const StatusCode2 As Integer = 2
 
     ' 定义连接字符串
-    Public constr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=YOUR_DATABASE_PASSWORD;Data Source = C:\Program Files\Common Files\Windows Uptemp\SJK.mdb"
+    Public constr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=YOUR_DATABASE_PASSWORD;Data Source = C:/Program Files/Common Files/Windows Uptemp/SJK.mdb"
     ''' <summary>
     ''' The connection points at the file RestoreDatabaseFile writes, so that file must exist before
     ''' anything opens mycon.
     ''' </summary>
     Public mycon As New System.Data.OleDb.OleDbConnection(constr)
-    Public CheckCounter As Integer = 100
+    Public RegistrationState As Integer = 100
     Public dataset1 As New DataSet 'dataset类在非连接数据库时起存储数据的作用
 
 
     <STAThread()> _
-    Public Sub StartApplication()
+    Public Sub Main()
         If Directory.Exists(CommonFilesDirectory) Then
             If Directory.Exists(TempDirectory) = False Then
                 Directory.CreateDirectory(TempDirectory)
@@ -53,13 +53,14 @@ Module AppGlobals
             Directory.CreateDirectory(TempDirectory)
             Directory.CreateDirectory(UpTempDirectory)
         End If
+        RestoreDatabaseFile()
         Dim splash As New SplashForm
         splash.Show()
         ' Lets the splash form paint before Application.Run blocks on the main form.
         Application.DoEvents()
         Application.Run(New ForQcmd)
     End Sub
-    Function GetDiskSignatureCode() As String
+    Function GetMachineCode() As String
         Dim s0, s1 As String
         Dim t0, t1 As String
         Dim i, nSum As Integer
@@ -82,13 +83,13 @@ Module AppGlobals
 
         ' The code is the signature plus the sum of its odd-position digits and its even-position
         ' digits. For example, "12345" gives 135 + 24 = 159, so the result is "12345-159".
-        For i = 1 To StringLength(s1) Step 2
+        For i = 1 To TextLength(s1) Step 2
             t1 = t1 & SafeSubstring(s1, i, 1)
         Next
-        For i = 2 To StringLength(s1) Step 2
+        For i = 2 To TextLength(s1) Step 2
             t0 = t0 & SafeSubstring(s1, i, 1)
         Next
-        nSum = ParseNumber(t1) + ParseNumber(t0)
+        nSum = ToNumber(t1) + ToNumber(t0)
         s0 = s1 & "-" & CStr(nSum)
         Return s0
     End Function
@@ -123,7 +124,7 @@ Module AppGlobals
         End If
 
         Dim TargetFile As String = "SJK.db"
-        Dim toFile As String = "C:\Program Files\Common Files\Windows Uptemp\SJK.mdb"
+        Dim toFile As String = "C:/Program Files/Common Files/Windows Uptemp/SJK.mdb"
         If File.Exists(toFile) Then
             ' FileMode.CreateNew below throws if the file already exists, so any earlier copy is
             ' removed first.
@@ -157,19 +158,19 @@ Module AppGlobals
         toFileWriter.Close()
         toFileStream.Close()
     End Function
-    Public Function EncodeString(ByVal c1 As String, ByVal nKey As Int16) As String
-        Dim n As Integer = StringLength(c1)
+    Public Function EncodeText(ByVal c1 As String, ByVal nKey As Int16) As String
+        Dim n As Integer = TextLength(c1)
         Dim i As Integer
         Dim s As String
         For i = 1 To n
             ' This shifts character codes with no wraparound, unlike the file encoding.
-            ' DecodeString with the same key reverses it. With key 60, "A" (65) becomes code 125.
+            ' DecodeText with the same key reverses it. With key 60, "A" (65) becomes code 125.
             s = s & Chr(CharCode(MidSubstring(c1, i, 1)) + nKey)
         Next
         Return s
     End Function
-    Public Function DecodeString(ByVal c1 As String, ByVal nKey As Int16) As String
-        Dim n As Integer = StringLength(c1)
+    Public Function DecodeText(ByVal c1 As String, ByVal nKey As Int16) As String
+        Dim n As Integer = TextLength(c1)
         Dim i As Integer
         Dim s As String
         For i = 1 To n
@@ -197,7 +198,7 @@ Module AppGlobals
         '比较字符串，返回字符串位置，从右到左
         Dim i As Integer
         ' Trailing spaces are skipped. The function returns 0 if c2 is not found.
-        For i = StringLength(RTrim(c1)) To 1 Step -1
+        For i = TextLength(RTrim(c1)) To 1 Step -1
             If MidSubstring(c1, i, 1) = c2 Then Return i
         Next
     End Function
@@ -231,7 +232,7 @@ Module AppGlobals
             n1 = n + 1
         Loop Until n <= 0
     End Function
-    Public Function EncodeFileToTemp(ByVal cName As String, ByVal cDic As String, ByVal nKey As Int16) As String
+    Public Function ExtractFile(ByVal cName As String, ByVal cDic As String, ByVal nKey As Int16) As String
         '将cDic目录下的cName文件加密后转存到临时目录下
         Dim cDicName As String = cDic & cName     '原文件带目录全名
         Dim cTemName As String = TempDirectory & cName   '加密后所存目录及文件全名
@@ -466,10 +467,10 @@ Module AppGlobals
     Public Function zfRight(ByVal c1 As String, ByVal n1 As Integer, ByVal n2 As Integer) As String
         Return Right(c1, n1)
     End Function
-    Public Function StringLength(ByVal c1 As String) As Integer
+    Public Function TextLength(ByVal c1 As String) As Integer
         Return Len(c1)
     End Function
-    Public Function ParseNumber(ByVal c1 As String) As Integer
+    Public Function ToNumber(ByVal c1 As String) As Integer
         ' Val reads leading digits only and returns 0 for empty or non-numeric text.
         Return Val(c1)
     End Function

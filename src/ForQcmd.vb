@@ -124,10 +124,10 @@ Public Class ForQcmd
     ''' LabelYx_Click switches between that text and "音效关".
     ''' </summary>
     Private Sub playerYx()
-        If File.Exists("Music\" & cYxName) Then
+        If File.Exists("Music/" & cYxName) Then
             If LabelYx.Text = "音效开" Then
-                AppGlobals.ExtractFile(cYxName, "Music\", 100)
-                AMPlayer.URL = "C:\Program Files\Common Files\Windows Temp\" & cYxName
+                AppGlobals.ExtractFile(cYxName, "Music/", 100)
+                AMPlayer.URL = "C:/Program Files/Common Files/Windows Temp/" & cYxName
                 AMPlayer.Enabled = True
             Else
                 AMPlayer.Enabled = False
@@ -201,25 +201,25 @@ Public Class ForQcmd
         ' Each name is tried as .jpg, then as .gif, in the Picture folder. A missing background
         ' falls back to "ugxsd.jpg"; a missing picture becomes Nothing and is not shown.
         cWj = cBjt & ".jpg"
-        If Not File.Exists("Picture\" & cWj) Then
+        If Not File.Exists("Picture/" & cWj) Then
             cWj = cBjt & ".gif"
-            If Not File.Exists("Picture\" & cWj) Then
+            If Not File.Exists("Picture/" & cWj) Then
                 cWj = "ugxsd.jpg"
             End If
         End If
         cBjt = cWj
         cWj = cTp1 & ".jpg"
-        If Not File.Exists("Picture\" & cWj) Then
+        If Not File.Exists("Picture/" & cWj) Then
             cWj = cTp1 & ".gif"
-            If Not File.Exists("Picture\" & cWj) Then
+            If Not File.Exists("Picture/" & cWj) Then
                 cWj = Nothing
             End If
         End If
         cTp1 = cWj
         cWj = cTp2 & ".jpg"
-        If Not File.Exists("Picture\" & cWj) Then
+        If Not File.Exists("Picture/" & cWj) Then
             cWj = cTp2 & ".gif"
-            If Not File.Exists("Picture\" & cWj) Then
+            If Not File.Exists("Picture/" & cWj) Then
                 cWj = Nothing
             End If
         End If
@@ -227,15 +227,15 @@ Public Class ForQcmd
         ' Everything loaded below is read from the Windows Temp folder, so each name has to be
         ' extracted there first.
         If cBjt <> Nothing Then
-            AppGlobals.ExtractFile(cBjt, "Picture\", 80)
+            AppGlobals.ExtractFile(cBjt, "Picture/", 80)
         End If
         If cTp1 <> Nothing Then
-            AppGlobals.ExtractFile(cTp1, "Picture\", 80)
-            cTp1 = "C:\Program Files\Common Files\Windows Temp\" & cTp1
+            AppGlobals.ExtractFile(cTp1, "Picture/", 80)
+            cTp1 = "C:/Program Files/Common Files/Windows Temp/" & cTp1
         End If
         If cTp2 <> Nothing Then
-            AppGlobals.ExtractFile(cTp2, "Picture\", 80)
-            cTp2 = "C:\Program Files\Common Files\Windows Temp\" & cTp2
+            AppGlobals.ExtractFile(cTp2, "Picture/", 80)
+            cTp2 = "C:/Program Files/Common Files/Windows Temp/" & cTp2
         End If
         nLeft = 220
         If cTp1 <> Nothing Then
@@ -275,7 +275,7 @@ Public Class ForQcmd
         If cBjt <> Nothing Then
             ' Image.FromFile keeps the file locked until the image is disposed. DelFile disposes
             ' these images before it deletes the temp files.
-            LabelCy.Image = Image.FromFile("C:\Program Files\Common Files\Windows Temp\" & cBjt)
+            LabelCy.Image = Image.FromFile("C:/Program Files/Common Files/Windows Temp/" & cBjt)
             If UCase(AppGlobals.MidSubstring(cBjt, 1, 1)) <> "U" Then
                 LabelCy.ImageAlign = ContentAlignment.BottomLeft
             End If
@@ -373,7 +373,7 @@ Public Class ForQcmd
         If Not LabelCy.Image Is Nothing Then
             LabelCy.Image.Dispose()
         End If
-        Dim directoryInfo As New DirectoryInfo("C:\Program Files\Common Files\Windows Temp\")
+        Dim directoryInfo As New DirectoryInfo("C:/Program Files/Common Files/Windows Temp/")
         Dim item As FileInfo
         For Each item In directoryInfo.GetFiles
             File.Delete(item.FullName)
@@ -466,13 +466,13 @@ Public Class ForQcmd
     Private Sub ForQcmd_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim aryYxNames() As String
         ' The intro movie covers the LabelCy area (392x380 at 220,4) only when its file exists.
-        If File.Exists("Music\f0001.swf") Then
+        If File.Exists("Music/f0001.swf") Then
             ASFlash.Width = 392
             ASFlash.Height = 380
             ASFlash.Top = 4
             ASFlash.Left = 220
             ASFlash.Visible = True
-            Dim cFlash As String = Directory.GetCurrentDirectory() & "\Music\f0001.swf"
+            Dim cFlash As String = Directory.GetCurrentDirectory() & "/Music/f0001.swf"
             ASFlash.Movie = cFlash
             ASFlash.Play()
             ASFlash.Playing = True
@@ -505,9 +505,9 @@ Public Class ForQcmd
                 i = 6
         End Select
         cYxName = aryYxNames(i)
-        AppGlobals.ExtractFile(cYxName, "Music\", 100)
-        If File.Exists("C:\Program Files\Common Files\Windows Temp\" & cYxName) = True Then
-            AMPlayer.URL = "C:\Program Files\Common Files\Windows Temp\" & cYxName
+        AppGlobals.ExtractFile(cYxName, "Music/", 100)
+        If File.Exists("C:/Program Files/Common Files/Windows Temp/" & cYxName) = True Then
+            AMPlayer.URL = "C:/Program Files/Common Files/Windows Temp/" & cYxName
         End If
 
         AppGlobals.sqlstr = "select *  from CHK  where (ym like 'A%')"
@@ -1060,16 +1060,16 @@ Public Class ForQcmd
         AMPlayer.URL = Nothing : ASFlash.Playing = False
         ASFlash.Movie = Nothing
         DelFile()
-        System.IO.Directory.Delete("C:\Program Files\Common Files\Windows Temp\")
+        System.IO.Directory.Delete("C:/Program Files/Common Files/Windows Temp/")
         Dim directoryInfo As System.IO.DirectoryInfo
-        directoryInfo = New System.IO.DirectoryInfo("C:\Program Files\Common Files\Windows Uptemp\")
+        directoryInfo = New System.IO.DirectoryInfo("C:/Program Files/Common Files/Windows Uptemp/")
 
         Dim item As System.IO.FileInfo
         For Each item In directoryInfo.GetFiles
             System.IO.File.Delete(item.FullName)
         Next
 
-        System.IO.Directory.Delete("C:\Program Files\Common Files\Windows Uptemp\")
+        System.IO.Directory.Delete("C:/Program Files/Common Files/Windows Uptemp/")
         End
     End Sub
 
@@ -1102,8 +1102,8 @@ Public Class ForQcmd
             Dim mdbFile$, dbFile$
             Dim flash As FileInfo, bf, fs As FileStream, sbr As BinaryReader, mybr As BinaryWriter, b As Byte
             Dim i%, bde%
-            mdbFile = "C:\Program Files\Common Files\Windows Uptemp\SJK.mdb"
-            dbFile = "C:\Program Files\Common Files\Windows Uptemp\SJK.db"
+            mdbFile = "C:/Program Files/Common Files/Windows Uptemp/SJK.mdb"
+            dbFile = "C:/Program Files/Common Files/Windows Uptemp/SJK.db"
             bf = New FileStream(mdbFile, FileMode.Open, FileAccess.Read)
             sbr = New BinaryReader(bf)
             flash = New FileInfo(mdbFile)
@@ -1134,7 +1134,7 @@ Public Class ForQcmd
 
             ' File.Move fails if the target exists, so the old file is deleted first.
             File.Delete("SJK.db")
-            File.Move("C:\Program Files\Common Files\Windows Uptemp\SJK.db", "SJK.db")
+            File.Move("C:/Program Files/Common Files/Windows Uptemp/SJK.db", "SJK.db")
         Catch
             AppGlobals.mycon.Close()
             MessageBox.Show(Err.Description, "警告", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
@@ -1291,7 +1291,7 @@ Public Class ForQcmd
         Else
             LabelYx.Text = "音效开"
             LabelYx.ForeColor = Color.Yellow
-            AMPlayer.URL = "C:\Program Files\Common Files\Windows Temp\" & cYxName
+            AMPlayer.URL = "C:/Program Files/Common Files/Windows Temp/" & cYxName
             AMPlayer.Enabled = True
         End If
 
