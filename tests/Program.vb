@@ -6,14 +6,7 @@
 ''' </summary>
 Module Program
     Public Sub Run(ByVal test As Action(Of ForQcmd))
-        Dim source As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "qcmd-" & Guid.NewGuid().ToString("N"))
-        For Each f As String In Directory.GetFiles(source, "*", SearchOption.AllDirectories)
-            Dim target As String = folder & f.Substring(source.Length)
-            Directory.CreateDirectory(Path.GetDirectoryName(target))
-            File.Copy(f, target)
-        Next
-        Directory.SetCurrentDirectory(folder)
+        Directory.SetCurrentDirectory(CopyProgram())
         Dim failure As Exception = Nothing
         Dim idle As EventHandler = Nothing
         idle = Sub(sender, e)
@@ -29,4 +22,52 @@ Module Program
         AppGlobals.Main()
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
+
+    ''' <summary>
+    ''' Raises a control's Click as a mouse click does.
+    ''' </summary>
+    Public Sub Click(ByVal control As Control)
+        control.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(control, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Clicks a list row: the selection moves, then the list's Click follows.
+    ''' </summary>
+    Public Sub Pick(ByVal form As ForQcmd, ByVal row As Integer)
+        form.ListBoxCmlb.SelectedIndex = row
+        Click(form.ListBoxCmlb)
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the tree node, root or child, that has this text.
+    ''' </summary>
+    Public Sub Choose(ByVal form As ForQcmd, ByVal text As String)
+        Click(form.TreeView1)
+        For Each root As TreeNode In form.TreeView1.Nodes
+            For Each node As TreeNode In New TreeNode() {root}.Concat(root.Nodes.Cast(Of TreeNode)())
+                If node.Text = text Then form.TreeView1.SelectedNode = node : Exit Sub
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The words of the rows listed now, read through the program's own DecodeText.
+    ''' </summary>
+    Public Function Listed() As String()
+        Return AppGlobals.mytable.Rows.Cast(Of DataRow)().Select(Function(r) AppGlobals.DecodeText(r(0).ToString(), 20)).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' A fresh copy of the program's folder: the built program and its data.
+    ''' </summary>
+    Public Function CopyProgram() As String
+        Dim source As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "qcmd-" & Guid.NewGuid().ToString("N"))
+        For Each f As String In Directory.GetFiles(source, "*", SearchOption.AllDirectories)
+            Dim target As String = folder & f.Substring(source.Length)
+            Directory.CreateDirectory(Path.GetDirectoryName(target))
+            File.Copy(f, target)
+        Next
+        Return folder
+    End Function
 End Module
