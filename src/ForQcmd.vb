@@ -72,6 +72,7 @@ Public Class ForQcmd
             End If
             PhoneticCode = AppGlobals.myrow(2).ToString
             StructureCode = AppGlobals.myrow(3).ToString
+            CategoryCode = AppGlobals.myrow(4).ToString
             LevelCode = AppGlobals.myrow(5).ToString
             Pinyin = AppGlobals.myrow(6).ToString
             LabelPy.Text = cKg & Pinyin & cKg
@@ -386,10 +387,10 @@ Public Class ForQcmd
     ''' </summary>
     Public Function ExecuteSQL(ByVal SQL As String, ByVal table As String) As Object
         Try
-            ' Fill adds rows to an existing DataTable of the same name rather than replacing them.
-            ' With start = 1 the current table is emptied first.
-            If AppGlobals.start = 1 Then
-                AppGlobals.mytable.Rows.Clear()
+            ' Fill adds rows to an existing DataTable of the same name rather than replacing them,
+            ' so the table being filled is emptied first.
+            If dataset1.Tables.Contains(table) Then
+                dataset1.Tables(table).Rows.Clear()
             End If
             AppGlobals.adapter1 = New OleDbDataAdapter(AppGlobals.sqlstr, AppGlobals.mycon)
             AppGlobals.adapter1.Fill(dataset1, table)
@@ -831,7 +832,7 @@ Public Class ForQcmd
         AppGlobals.DynamicTreeview(7) = "第一三字，"
         AppGlobals.DynamicTreeview(8) = "第一四字，"
         AppGlobals.DynamicTreeview(9) = "第二三字，"
-        AppGlobals.DynamicTreeview(10) = "第三四字，"
+        AppGlobals.DynamicTreeview(10) = "第二四字，"
         ShowTreeview(AppGlobals.DynamicTreeview)
         If RadioButtonYkz.Checked = True Then
             ListBoxCmlb.DataSource = Nothing

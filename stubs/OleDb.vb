@@ -98,24 +98,24 @@ Namespace Global.System.Data.OleDb
     End Class
 
     ''' <summary>
-    ''' Jet's Left: the first n characters, none for n below 1.
+    ''' Jet's Left: the first n characters.
     ''' </summary>
     <SqliteFunction(Name:="jet_left", Arguments:=2, FuncType:=FunctionType.Scalar)> _
     Public Class JetLeft
         Inherits SqliteFunction
         Public Overrides Function Invoke(ByVal args() As Object) As Object
-            Return Left(Convert.ToString(args(0)), Math.Max(0, CInt(args(1))))
+            Return Left(Convert.ToString(args(0)), CInt(args(1)))
         End Function
     End Class
 
     ''' <summary>
-    ''' Jet's Right: the last n characters, none for n below 1.
+    ''' Jet's Right: the last n characters.
     ''' </summary>
     <SqliteFunction(Name:="jet_right", Arguments:=2, FuncType:=FunctionType.Scalar)> _
     Public Class JetRight
         Inherits SqliteFunction
         Public Overrides Function Invoke(ByVal args() As Object) As Object
-            Return Right(Convert.ToString(args(0)), Math.Max(0, CInt(args(1))))
+            Return Right(Convert.ToString(args(0)), CInt(args(1)))
         End Function
     End Class
 

@@ -43,11 +43,9 @@ Module Program
     ''' </summary>
     Public Sub Choose(ByVal form As ForQcmd, ByVal text As String)
         Click(form.TreeView1)
-        For Each root As TreeNode In form.TreeView1.Nodes
-            For Each node As TreeNode In New TreeNode() {root}.Concat(root.Nodes.Cast(Of TreeNode)())
-                If node.Text = text Then form.TreeView1.SelectedNode = node : Exit Sub
-            Next
-        Next
+        form.TreeView1.SelectedNode = form.TreeView1.Nodes.Cast(Of TreeNode)() _
+            .SelectMany(Function(root) New TreeNode() {root}.Concat(root.Nodes.Cast(Of TreeNode)())) _
+            .First(Function(node) node.Text = text)
     End Sub
 
     ''' <summary>
@@ -70,4 +68,12 @@ Module Program
         Next
         Return folder
     End Function
+
+    ''' <summary>
+    ''' Types a keyword and clicks 搜索.
+    ''' </summary>
+    Public Sub Search(ByVal form As ForQcmd, ByVal keyword As String)
+        form.TextBoxGjc.Text = keyword
+        form.ButtonSs.PerformClick()
+    End Sub
 End Module
