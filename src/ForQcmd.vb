@@ -503,7 +503,7 @@ Public Class ForQcmd
             Case 43 To 50
                 i = 6
             Case 51 To 59
-                i = 6
+                i = 7
         End Select
         cYxName = aryYxNames(i)
         AppGlobals.ExtractFile(cYxName, "Music/", 100)

@@ -68,6 +68,11 @@ Public Class EntryTests
                 top = form.PictureBoxBj1.Top
                 tick.Invoke(form.Timer1, New Object() {EventArgs.Empty})
                 Assert.Equal(top - 4, form.PictureBoxBj1.Top)
+                ' A tick that finds start at 1 moves once more and stops the timer.
+                AppGlobals.start = 1
+                tick.Invoke(form.Timer1, New Object() {EventArgs.Empty})
+                Assert.Equal(top - 8, form.PictureBoxBj1.Top)
+                Assert.False(form.Timer1.Enabled)
             End Sub)
     End Sub
 
@@ -108,10 +113,16 @@ Public Class EntryTests
     <Fact>
     Public Sub ADatabaseOfTheWrongSizeIsRefused()
         Run(Sub(form)
+                ' 4866048 bytes: the largest accepted size is 16 bytes more.
                 Using db As New FileStream("SJK.db", FileMode.Append)
-                    db.Write(New Byte(16) {}, 0, 17)
+                    db.Write(New Byte(15) {}, 0, 16)
                 End Using
                 Pick(form, 0)
+                Assert.Equal("请下载最新版本！", form.TextBoxGjc.Text)
+                Using db As New FileStream("SJK.db", FileMode.Append)
+                    db.WriteByte(0)
+                End Using
+                Pick(form, 1)
                 Assert.Equal("数据库有错！", form.TextBoxGjc.Text)
                 Assert.False(form.ListBoxCmlb.Enabled)
                 Assert.False(form.TreeView1.Enabled)

@@ -4,6 +4,9 @@ Public Class QueryTests
         Run(Sub(form)
                 Choose(form, "B")
                 Assert.Equal({"比比皆是", "白雪皑皑", "不到黄河心不死", "不以规矩，不能成方圆", "不患人之不己知，患不知人也"}, Listed())
+                ' The trial decodes only 'A' lists, and five rows are too few for a search set.
+                Assert.Equal(AppGlobals.EncodeText("比比皆是", 20), form.ListBoxCmlb.Items(0))
+                Assert.False(form.RadioButtonJgz.Enabled)
             End Sub)
     End Sub
 
