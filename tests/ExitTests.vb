@@ -36,5 +36,7 @@ Public Class ExitTests
         Assert.True(program.WaitForExit(30000))
         Assert.False(Directory.Exists(AppGlobals.TempDirectory))
         Assert.False(Directory.Exists(AppGlobals.UpTempDirectory))
+        Directory.SetCurrentDirectory(Path.GetTempPath())
+        Directory.Delete(folder, True)
     End Sub
 End Class

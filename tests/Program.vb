@@ -6,7 +6,8 @@
 ''' </summary>
 Module Program
     Public Sub Run(ByVal test As Action(Of ForQcmd))
-        Directory.SetCurrentDirectory(CopyProgram())
+        Dim folder As String = CopyProgram()
+        Directory.SetCurrentDirectory(folder)
         Dim failure As Exception = Nothing
         Dim idle As EventHandler = Nothing
         idle = Sub(sender, e)
@@ -20,6 +21,8 @@ Module Program
                End Sub
         AddHandler Application.Idle, idle
         AppGlobals.Main()
+        Directory.SetCurrentDirectory(Path.GetTempPath())
+        Directory.Delete(folder, True)
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
