@@ -47,30 +47,29 @@ Public Class EntryTests
     <Fact>
     Public Sub TimerTicksMoveThePicturesAndWrapThemAtTheEdge()
         Run(Sub(form)
-                Dim tick As Reflection.MethodInfo = GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                 Pick(form, 1)
                 Assert.True(form.Timer1.Enabled)
-                tick.Invoke(form.Timer1, New Object() {EventArgs.Empty})
+                Raise(form.Timer1, "OnTick", EventArgs.Empty)
                 Assert.Equal(356, form.PictureBoxBj1.Left)
                 Assert.Equal(236, form.PictureBoxBj2.Left)
                 form.PictureBoxBj1.Left = -28
                 form.PictureBoxBj2.Left = 388
-                tick.Invoke(form.Timer1, New Object() {EventArgs.Empty})
+                Raise(form.Timer1, "OnTick", EventArgs.Empty)
                 Assert.Equal(392, form.PictureBoxBj1.Left)
                 Assert.Equal(-160, form.PictureBoxBj2.Left)
 
                 ' 22cloud8 moves down, 73fish stays; 12tree7 moves up.
                 Pick(form, 3)
                 Dim top As Integer = form.PictureBoxBj1.Top
-                tick.Invoke(form.Timer1, New Object() {EventArgs.Empty})
+                Raise(form.Timer1, "OnTick", EventArgs.Empty)
                 Assert.Equal(top + 4, form.PictureBoxBj1.Top)
                 Pick(form, 2)
                 top = form.PictureBoxBj1.Top
-                tick.Invoke(form.Timer1, New Object() {EventArgs.Empty})
+                Raise(form.Timer1, "OnTick", EventArgs.Empty)
                 Assert.Equal(top - 4, form.PictureBoxBj1.Top)
                 ' A tick that finds start at 1 moves once more and stops the timer.
                 AppGlobals.start = 1
-                tick.Invoke(form.Timer1, New Object() {EventArgs.Empty})
+                Raise(form.Timer1, "OnTick", EventArgs.Empty)
                 Assert.Equal(top - 8, form.PictureBoxBj1.Top)
                 Assert.False(form.Timer1.Enabled)
             End Sub)

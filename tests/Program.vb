@@ -27,10 +27,17 @@ Module Program
     End Sub
 
     ''' <summary>
+    ''' Raises an event through its protected On... method, as the control itself does.
+    ''' </summary>
+    Public Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, New Object() {e})
+    End Sub
+
+    ''' <summary>
     ''' Raises a control's Click as a mouse click does.
     ''' </summary>
     Public Sub Click(ByVal control As Control)
-        control.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(control, New Object() {EventArgs.Empty})
+        Raise(control, "OnClick", EventArgs.Empty)
     End Sub
 
     ''' <summary>

@@ -24,7 +24,7 @@ Public Class QueryTests
                     Assert.Equal("字母不对！", form.TextBoxGjc.Text)
                 Next
                 form.TextBoxGjc.Text = "SS"
-                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form.TextBoxGjc, New Object() {New KeyEventArgs(Keys.Enter)})
+                Raise(form.TextBoxGjc, "OnKeyDown", New KeyEventArgs(Keys.Enter))
                 Assert.Equal({"世上无难事", "世上没有不散的筵席"}, Listed())
             End Sub)
     End Sub
