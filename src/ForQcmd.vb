@@ -832,7 +832,7 @@ Public Class ForQcmd
         AppGlobals.DynamicTreeview(7) = "第一三字，"
         AppGlobals.DynamicTreeview(8) = "第一四字，"
         AppGlobals.DynamicTreeview(9) = "第二三字，"
-        AppGlobals.DynamicTreeview(10) = "第二四字，"
+        AppGlobals.DynamicTreeview(10) = "第三四字，"
         ShowTreeview(AppGlobals.DynamicTreeview)
         If RadioButtonYkz.Checked = True Then
             ListBoxCmlb.DataSource = Nothing

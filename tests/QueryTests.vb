@@ -36,7 +36,7 @@ Public Class QueryTests
                 Assert.Equal(11, form.TreeView1.Nodes.Count)
                 For Each line As String In {"第一个字 傲 傲然挺立 傲雪凌霜", "第二个字 然 傲然挺立 安然无恙", "第三个字 及 爱屋及乌", "第四个字 手 爱不释手", _
                                             "最后一字 面 碍于情面", "包含某字 牙 以牙还牙", "第一二字 安然 安然无恙", "第一三字 自欺 自欺欺人", _
-                                            "第一四字 以毒 以毒攻毒", "第二三字 欺欺 自欺欺人", "第二四字 牙牙 以牙还牙"}
+                                            "第一四字 以毒 以毒攻毒", "第二三字 欺欺 自欺欺人", "第三四字 攻毒 以毒攻毒"}
                     Dim parts As String() = line.Split(" "c)
                     Choose(form, parts(0))
                     Search(form, parts(1))
