@@ -144,7 +144,7 @@ Module AppGlobals
 
         ' Each byte gets 60 added modulo 256, the same value as ShiftKey. For example, 200 becomes
         ' 260 - 256 = 4, and 100 becomes 160.
-        For i As Integer = 0 To TargetFileInfo.Length
+        For i As Integer = 0 To TargetFileInfo.Length - 1
             Dim nbuffer As Byte = writebuffer(i)
             Dim n As Integer = nbuffer
             If n + 60 <= 255 Then
@@ -189,7 +189,7 @@ Module AppGlobals
             Case 2
                 GetStr = Mid(c1, n2 + 1)
                 ' With no second comma, field 2 runs to the end of the string.
-                If n3 > 0 Then GetStr = MidSubstring(c1, n2 + 1, n3 - n2)
+                If n3 > 0 Then GetStr = MidSubstring(c1, n2 + 1, n3 - n2 - 1)
             Case 3
                 Return Mid(c1, n3 + 1)
         End Select
@@ -246,7 +246,10 @@ Module AppGlobals
             Dim TargetFileInfo As New FileInfo(cDicName)
             ' An empty source leaves no temp file at all, because any older copy was already
             ' deleted above.
-            If TargetFileInfo.Length = 0 Then Exit Function
+            If TargetFileInfo.Length = 0 Then
+                TargetFileReader.Close()
+                Exit Function
+            End If
             Dim writebuffer(TargetFileInfo.Length) As Byte
             TargetFileReader.Read(writebuffer, 0, TargetFileInfo.Length)
             TargetFileReader.Close()
@@ -256,7 +259,7 @@ Module AppGlobals
             Dim nbuffer As Byte
             Dim n As Integer
             ' The key is added modulo 256 per byte. With key 80, 200 becomes 280 - 256 = 24.
-            For i As Integer = 0 To TargetFileInfo.Length
+            For i As Integer = 0 To TargetFileInfo.Length - 1
                 nbuffer = writebuffer(i)
                 n = nbuffer
                 If n + nKey <= 255 Then

@@ -1326,7 +1326,7 @@ Public Class ForQcmd
 
                 Case 8
                     PictureBoxBj1.Top += 4   '向下
-                    If PictureBoxBj1.Top >= LabelCy.Height Then PictureBoxBj1.Top = 0 - 380
+                    If PictureBoxBj1.Top >= LabelCy.Height Then PictureBoxBj1.Top = 0 - PictureBoxBj1.Height
 
                 Case 9
             End Select

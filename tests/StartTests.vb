@@ -2,7 +2,7 @@ Public Class StartTests
     <Fact>
     Public Sub StartOpensTheWindowWithTheAList()
         Run(Sub(form)
-                Assert.True(File.Exists(AppGlobals.UpTempDirectory & "SJK.mdb"))
+                Assert.Equal(New FileInfo("SJK.db").Length, New FileInfo(AppGlobals.UpTempDirectory & "SJK.mdb").Length)
                 Assert.Equal(23, form.TreeView1.Nodes.Count)
                 Assert.Equal(28, form.ListBoxCmlb.Items.Count)
                 Assert.Equal("爱不释手", form.ListBoxCmlb.Items(0))
@@ -15,7 +15,7 @@ Public Class StartTests
                 Assert.Equal(Directory.GetCurrentDirectory() & "/Music/f0001.swf", form.ASFlash.Movie)
                 Assert.True(form.ASFlash.Playing)
                 Assert.Matches("^" & AppGlobals.TempDirectory & "m00[0-9]{2}[.]mid$", form.AMPlayer.URL)
-                Assert.True(File.Exists(form.AMPlayer.URL))
+                Assert.Equal(New FileInfo("Music/" & Path.GetFileName(form.AMPlayer.URL)).Length, New FileInfo(form.AMPlayer.URL).Length)
             End Sub)
     End Sub
 

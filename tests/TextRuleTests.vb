@@ -22,6 +22,7 @@ Public Class TextRuleTests
         Assert.Equal(4, AppGlobals.IndexStr("a,b,c", ",", 2))
         Assert.Equal(0, AppGlobals.IndexStr("a,b,c", ",", 3))
         Assert.Equal(2, AppGlobals.CountStr("a,b,c", ","))
+        Assert.Equal("b", AppGlobals.GetStr("a,b,c", 2))
         Assert.Equal(4, AppGlobals.FindLastIndex("a-b-c  ", "-"))
         Assert.Equal(0, AppGlobals.FindLastIndex("abc", "-"))
     End Sub
