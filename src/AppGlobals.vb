@@ -13,7 +13,7 @@ Module AppGlobals
     Public DynamicTreeview2() As String
 
     Public Const NHEIGHT As Integer = 160
-    Public Const nWith0 As Integer = 392
+    Public Const nWidth0 As Integer = 392
     Public Const nHeight0 As Integer = 380
     Public Const DICP As String = "Picture/"
     Public Const DICM As String = "Music/"
@@ -124,7 +124,7 @@ Module AppGlobals
         End If
 
         Dim TargetFile As String = "SJK.db"
-        Dim toFile As String = "C:/Program Files/Common Files/Windows Uptemp/SJK.mdb"
+        Dim toFile As String = UpTempDirectory & "SJK.mdb"
         If File.Exists(toFile) Then
             ' FileMode.CreateNew below throws if the file already exists, so any earlier copy is
             ' removed first.
@@ -142,15 +142,15 @@ Module AppGlobals
         Dim toFileWriter As New BinaryWriter(toFileStream)
 
 
-        ' Each byte gets 60 added modulo 256, the same value as ShiftKey. For example, 200 becomes
+        ' Each byte gets ShiftKey (60) added modulo 256. For example, 200 becomes
         ' 260 - 256 = 4, and 100 becomes 160.
         For i As Integer = 0 To TargetFileInfo.Length - 1
             Dim nbuffer As Byte = writebuffer(i)
             Dim n As Integer = nbuffer
-            If n + 60 <= 255 Then
-                nbuffer = 60 + nbuffer
+            If n + ShiftKey <= 255 Then
+                nbuffer = ShiftKey + nbuffer
             Else
-                nbuffer = 60 - 256 + nbuffer
+                nbuffer = ShiftKey - 256 + nbuffer
             End If
             toFileWriter.Write(nbuffer)
         Next

@@ -125,10 +125,10 @@ Public Class ForQcmd
     ''' LabelYx_Click switches between that text and "音效关".
     ''' </summary>
     Private Sub playerYx()
-        If File.Exists("Music/" & cYxName) Then
+        If File.Exists(AppGlobals.DICM & cYxName) Then
             If LabelYx.Text = "音效开" Then
-                AppGlobals.ExtractFile(cYxName, "Music/", 100)
-                AMPlayer.URL = "C:/Program Files/Common Files/Windows Temp/" & cYxName
+                AppGlobals.ExtractFile(cYxName, AppGlobals.DICM, 100)
+                AMPlayer.URL = AppGlobals.TempDirectory & cYxName
                 AMPlayer.Enabled = True
             Else
                 AMPlayer.Enabled = False
@@ -202,25 +202,25 @@ Public Class ForQcmd
         ' Each name is tried as .jpg, then as .gif, in the Picture folder. A missing background
         ' falls back to "ugxsd.jpg"; a missing picture becomes Nothing and is not shown.
         cWj = cBjt & ".jpg"
-        If Not File.Exists("Picture/" & cWj) Then
+        If Not File.Exists(AppGlobals.DICP & cWj) Then
             cWj = cBjt & ".gif"
-            If Not File.Exists("Picture/" & cWj) Then
+            If Not File.Exists(AppGlobals.DICP & cWj) Then
                 cWj = "ugxsd.jpg"
             End If
         End If
         cBjt = cWj
         cWj = cTp1 & ".jpg"
-        If Not File.Exists("Picture/" & cWj) Then
+        If Not File.Exists(AppGlobals.DICP & cWj) Then
             cWj = cTp1 & ".gif"
-            If Not File.Exists("Picture/" & cWj) Then
+            If Not File.Exists(AppGlobals.DICP & cWj) Then
                 cWj = Nothing
             End If
         End If
         cTp1 = cWj
         cWj = cTp2 & ".jpg"
-        If Not File.Exists("Picture/" & cWj) Then
+        If Not File.Exists(AppGlobals.DICP & cWj) Then
             cWj = cTp2 & ".gif"
-            If Not File.Exists("Picture/" & cWj) Then
+            If Not File.Exists(AppGlobals.DICP & cWj) Then
                 cWj = Nothing
             End If
         End If
@@ -228,15 +228,15 @@ Public Class ForQcmd
         ' Everything loaded below is read from the Windows Temp folder, so each name has to be
         ' extracted there first.
         If cBjt <> Nothing Then
-            AppGlobals.ExtractFile(cBjt, "Picture/", 80)
+            AppGlobals.ExtractFile(cBjt, AppGlobals.DICP, AppGlobals.ShiftKeyAlt)
         End If
         If cTp1 <> Nothing Then
-            AppGlobals.ExtractFile(cTp1, "Picture/", 80)
-            cTp1 = "C:/Program Files/Common Files/Windows Temp/" & cTp1
+            AppGlobals.ExtractFile(cTp1, AppGlobals.DICP, AppGlobals.ShiftKeyAlt)
+            cTp1 = AppGlobals.TempDirectory & cTp1
         End If
         If cTp2 <> Nothing Then
-            AppGlobals.ExtractFile(cTp2, "Picture/", 80)
-            cTp2 = "C:/Program Files/Common Files/Windows Temp/" & cTp2
+            AppGlobals.ExtractFile(cTp2, AppGlobals.DICP, AppGlobals.ShiftKeyAlt)
+            cTp2 = AppGlobals.TempDirectory & cTp2
         End If
         nLeft = 220
         If cTp1 <> Nothing Then
@@ -276,7 +276,7 @@ Public Class ForQcmd
         If cBjt <> Nothing Then
             ' Image.FromFile keeps the file locked until the image is disposed. DelFile disposes
             ' these images before it deletes the temp files.
-            LabelCy.Image = Image.FromFile("C:/Program Files/Common Files/Windows Temp/" & cBjt)
+            LabelCy.Image = Image.FromFile(AppGlobals.TempDirectory & cBjt)
             If UCase(AppGlobals.MidSubstring(cBjt, 1, 1)) <> "U" Then
                 LabelCy.ImageAlign = ContentAlignment.BottomLeft
             End If
@@ -292,8 +292,8 @@ Public Class ForQcmd
             End If
             PictureBoxBj1.Width = nKd1
             PictureBoxBj1.Height = nGd1
-            ' 392 and 380 are the same width and height that Timer1_Tick uses as wrap bounds.
-            PictureBoxBj1.Location = AppGlobals.ComputeAnchorPoint(nWz1, 392, 380, nLeft, nKd1, nGd1)
+            ' Timer1_Tick uses the same nWidth0 and nHeight0 as wrap bounds.
+            PictureBoxBj1.Location = AppGlobals.ComputeAnchorPoint(nWz1, AppGlobals.nWidth0, AppGlobals.nHeight0, nLeft, nKd1, nGd1)
             PictureBoxBj1.Visible = True
             If nBl2 > 0 Then
                 nKd2 = nKd2 * (nBl2 * nBl2 / 2)
@@ -302,7 +302,7 @@ Public Class ForQcmd
             PictureBoxBj2.Image = Image.FromFile(cTp2)
             PictureBoxBj2.Width = nKd2
             PictureBoxBj2.Height = nGd2
-            PictureBoxBj2.Location = AppGlobals.ComputeAnchorPoint(nWz2, 392, 380, nLeft, nKd2, nGd2)
+            PictureBoxBj2.Location = AppGlobals.ComputeAnchorPoint(nWz2, AppGlobals.nWidth0, AppGlobals.nHeight0, nLeft, nKd2, nGd2)
             PictureBoxBj2.Visible = True
         End If
         If cTp1 <> Nothing And cTp2 = Nothing Then
@@ -310,7 +310,7 @@ Public Class ForQcmd
             PictureBoxBj2.Image = Nothing
             PictureBoxBj1.Width = nKd1
             PictureBoxBj1.Height = nGd1
-            PictureBoxBj1.Location = AppGlobals.ComputeAnchorPoint(nWz1, 392, 380, nLeft, nKd1, nGd1)
+            PictureBoxBj1.Location = AppGlobals.ComputeAnchorPoint(nWz1, AppGlobals.nWidth0, AppGlobals.nHeight0, nLeft, nKd1, nGd1)
             PictureBoxBj1.Visible = True
             PictureBoxBj2.Visible = False
         End If
@@ -374,7 +374,7 @@ Public Class ForQcmd
         If Not LabelCy.Image Is Nothing Then
             LabelCy.Image.Dispose()
         End If
-        Dim directoryInfo As New DirectoryInfo("C:/Program Files/Common Files/Windows Temp/")
+        Dim directoryInfo As New DirectoryInfo(AppGlobals.TempDirectory)
         Dim item As FileInfo
         For Each item In directoryInfo.GetFiles
             File.Delete(item.FullName)
@@ -467,9 +467,9 @@ Public Class ForQcmd
     Private Sub ForQcmd_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim aryYxNames() As String
         ' The intro movie covers the LabelCy area (392x380 at 220,4) only when its file exists.
-        If File.Exists("Music/f0001.swf") Then
-            ASFlash.Width = 392
-            ASFlash.Height = 380
+        If File.Exists(AppGlobals.DICM & "f0001.swf") Then
+            ASFlash.Width = AppGlobals.nWidth0
+            ASFlash.Height = AppGlobals.nHeight0
             ASFlash.Top = 4
             ASFlash.Left = 220
             ASFlash.Visible = True
@@ -506,9 +506,9 @@ Public Class ForQcmd
                 i = 7
         End Select
         cYxName = aryYxNames(i)
-        AppGlobals.ExtractFile(cYxName, "Music/", 100)
-        If File.Exists("C:/Program Files/Common Files/Windows Temp/" & cYxName) = True Then
-            AMPlayer.URL = "C:/Program Files/Common Files/Windows Temp/" & cYxName
+        AppGlobals.ExtractFile(cYxName, AppGlobals.DICM, 100)
+        If File.Exists(AppGlobals.TempDirectory & cYxName) = True Then
+            AMPlayer.URL = AppGlobals.TempDirectory & cYxName
         End If
 
         AppGlobals.sqlstr = "select *  from CHK  where (ym like 'A%')"
@@ -1061,16 +1061,16 @@ Public Class ForQcmd
         AMPlayer.URL = Nothing : ASFlash.Playing = False
         ASFlash.Movie = Nothing
         DelFile()
-        System.IO.Directory.Delete("C:/Program Files/Common Files/Windows Temp/")
+        System.IO.Directory.Delete(AppGlobals.TempDirectory)
         Dim directoryInfo As System.IO.DirectoryInfo
-        directoryInfo = New System.IO.DirectoryInfo("C:/Program Files/Common Files/Windows Uptemp/")
+        directoryInfo = New System.IO.DirectoryInfo(AppGlobals.UpTempDirectory)
 
         Dim item As System.IO.FileInfo
         For Each item In directoryInfo.GetFiles
             System.IO.File.Delete(item.FullName)
         Next
 
-        System.IO.Directory.Delete("C:/Program Files/Common Files/Windows Uptemp/")
+        System.IO.Directory.Delete(AppGlobals.UpTempDirectory)
         End
     End Sub
 
@@ -1292,7 +1292,7 @@ Public Class ForQcmd
         Else
             LabelYx.Text = "音效开"
             LabelYx.ForeColor = Color.Yellow
-            AMPlayer.URL = "C:/Program Files/Common Files/Windows Temp/" & cYxName
+            AMPlayer.URL = AppGlobals.TempDirectory & cYxName
             AMPlayer.Enabled = True
         End If
 
@@ -1312,17 +1312,17 @@ Public Class ForQcmd
                 Case 0
                 Case 1
                     PictureBoxBj1.Left -= 4   '向左
-                    If PictureBoxBj1.Left <= 0 - PictureBoxBj1.Width Then PictureBoxBj1.Left = 392
+                    If PictureBoxBj1.Left <= 0 - PictureBoxBj1.Width Then PictureBoxBj1.Left = AppGlobals.nWidth0
                 Case 2
                 Case 3
                 Case 4
                     PictureBoxBj1.Left += 4   '向右
-                    If PictureBoxBj1.Left >= 392 Then PictureBoxBj1.Left = 0 - PictureBoxBj1.Width
+                    If PictureBoxBj1.Left >= AppGlobals.nWidth0 Then PictureBoxBj1.Left = 0 - PictureBoxBj1.Width
                 Case 5
                 Case 6
                 Case 7
                     PictureBoxBj1.Top -= 4   '向上
-                    If PictureBoxBj1.Top <= 0 - PictureBoxBj1.Height Then PictureBoxBj1.Top = 380
+                    If PictureBoxBj1.Top <= 0 - PictureBoxBj1.Height Then PictureBoxBj1.Top = AppGlobals.nHeight0
 
                 Case 8
                     PictureBoxBj1.Top += 4   '向下
@@ -1336,20 +1336,20 @@ Public Class ForQcmd
                 Case 0
                 Case 1
                     PictureBoxBj2.Left -= 4
-                    If PictureBoxBj2.Left <= 0 - PictureBoxBj2.Width Then PictureBoxBj2.Left = 392
+                    If PictureBoxBj2.Left <= 0 - PictureBoxBj2.Width Then PictureBoxBj2.Left = AppGlobals.nWidth0
                 Case 2
                 Case 3
                 Case 4
                     PictureBoxBj2.Left += 4
-                    If PictureBoxBj2.Left >= 392 Then PictureBoxBj2.Left = 0 - PictureBoxBj2.Width
+                    If PictureBoxBj2.Left >= AppGlobals.nWidth0 Then PictureBoxBj2.Left = 0 - PictureBoxBj2.Width
                 Case 5
                 Case 6
                 Case 7
                     PictureBoxBj2.Top -= 4
-                    If PictureBoxBj2.Top <= 0 - PictureBoxBj2.Height Then PictureBoxBj2.Top = 380
+                    If PictureBoxBj2.Top <= 0 - PictureBoxBj2.Height Then PictureBoxBj2.Top = AppGlobals.nHeight0
                 Case 8
                     PictureBoxBj2.Top += 4
-                    If PictureBoxBj2.Top >= 380 Then PictureBoxBj2.Top = 0 - PictureBoxBj2.Height
+                    If PictureBoxBj2.Top >= AppGlobals.nHeight0 Then PictureBoxBj2.Top = 0 - PictureBoxBj2.Height
                 Case 9
             End Select
 
