@@ -130,14 +130,14 @@ Module AppGlobals
             ' removed first.
             File.Delete(toFile)
         End If
-        Dim TargetFileStream As Object = New FileStream(TargetFile, FileMode.Open, FileAccess.Read)
+        Dim TargetFileStream As New FileStream(TargetFile, FileMode.Open, FileAccess.Read)
 
         Dim TargetFileReader As New BinaryReader(TargetFileStream)
         Dim TargetFileInfo As New FileInfo(TargetFile)
         Dim writebuffer(TargetFileInfo.Length) As Byte
         TargetFileReader.Read(writebuffer, 0, TargetFileInfo.Length)
         TargetFileReader.Close()
-        TargetFileStream.close()
+        TargetFileStream.Close()
         Dim toFileStream As New FileStream(toFile, FileMode.CreateNew)
         Dim toFileWriter As New BinaryWriter(toFileStream)
 
@@ -240,7 +240,7 @@ Module AppGlobals
         If File.Exists(cTemName) Then File.Delete(cTemName)
 
         Try
-            Dim TargetFileStream As Object = New FileStream(cDicName, FileMode.Open, FileAccess.Read)
+            Dim TargetFileStream As New FileStream(cDicName, FileMode.Open, FileAccess.Read)
 
             Dim TargetFileReader As New BinaryReader(TargetFileStream)
             Dim TargetFileInfo As New FileInfo(cDicName)
@@ -253,7 +253,7 @@ Module AppGlobals
             Dim writebuffer(TargetFileInfo.Length) As Byte
             TargetFileReader.Read(writebuffer, 0, TargetFileInfo.Length)
             TargetFileReader.Close()
-            TargetFileStream.close()
+            TargetFileStream.Close()
             Dim toFileStream As New FileStream(cTemName, FileMode.CreateNew)
             Dim toFileWriter As New BinaryWriter(toFileStream)
             Dim nbuffer As Byte

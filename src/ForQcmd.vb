@@ -242,19 +242,15 @@ Public Class ForQcmd
         If cTp1 <> Nothing Then
             ' The Bitmap is disposed as soon as its size is read, so the file is not held open
             ' while it sits in the temp folder.
-            Dim gTp1 As Graphics = Me.CreateGraphics()
             Dim imgTp1 As Image = New Bitmap(cTp1)
             nKd1 = imgTp1.Width
             nGd1 = imgTp1.Height
-            gTp1.Dispose()
             imgTp1.Dispose()
         End If
         If cTp2 <> Nothing Then
-            Dim gTp2 As Graphics = Me.CreateGraphics()
             Dim imgTp2 As Image = New Bitmap(cTp2)
             nKd2 = imgTp2.Width
             nGd2 = imgTp2.Height
-            gTp2.Dispose()
             imgTp2.Dispose()
         End If
         If cBjt <> Nothing Then
@@ -331,7 +327,7 @@ Public Class ForQcmd
     ''' </summary>
     Private Sub ShowTreeview(ByRef DynTree() As String)
         Dim j%, i%, nDhs%, nWz%, nWz2%, nSx%
-        Dim tNode As New TreeNode
+        Dim tNode As TreeNode
         TreeView1.Nodes.Clear()
         nSx = UBound(DynTree, 1)
         For i = 0 To nSx
@@ -573,7 +569,7 @@ Public Class ForQcmd
         End If
         Dim lj1 As New TreeNode
 
-        Dim gl$, catalog$
+        Dim catalog$
         lj1.Text = TreeView1.SelectedNode.Text
         ListBoxCmlb.BackColor = Color.Yellow
         If RadioButtonJgz.Checked Then
@@ -589,7 +585,7 @@ Public Class ForQcmd
             End If
         End If
         If RadioButtonZs.Checked Then
-            Dim shu$, slxs$, lx$
+            Dim slxs$, lx$
             slxs = "，"
             slxs = AppGlobals.EncodeText(slxs, 20)
             lx = lj1.Text
@@ -618,7 +614,7 @@ Public Class ForQcmd
             End Select
         End If
         If RadioButtonJz.Checked Then
-            Dim bj%, slxs$, lx$
+            Dim slxs$, lx$
             slxs = "，"
             slxs = AppGlobals.EncodeText(slxs, 20)
             lx = lj1.Text
@@ -686,8 +682,8 @@ Public Class ForQcmd
     End Sub
 
     Private Sub ButtonSs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSs.Click
-        Dim gl$, catalog$, gl1$
-        Dim gjc$, gjc1$, gjc2$, gjc3$, gjc4$
+        Dim catalog$
+        Dim gjc$, gjc1$, gjc2$, gjc4$
         gjc = Trim(TextBoxGjc.Text)
         gjc1 = AppGlobals.MidSubstring(gjc, 1, 1)
         gjc2 = AppGlobals.MidSubstring(gjc, 2, 1)
@@ -714,12 +710,11 @@ Public Class ForQcmd
             AppGlobals.sqlstr = catalog + " where (ym like '" + gjc + "%')"
         End If
         If RadioButtonCm.Checked Then
-            Dim TreeNode1 As New TreeNode, mytree$
+            Dim TreeNode1 As TreeNode, mytree$
             TreeNode1 = TreeView1.SelectedNode
             If TreeNode1 Is Nothing Then
                 mytree = ""
             Else
-                TreeNode1.Text = TreeView1.SelectedNode.Text
                 mytree = TreeNode1.Text
             End If
             ' Each '_' matches exactly one character, so '__X%' puts X third. In two-character
@@ -1010,7 +1005,7 @@ Public Class ForQcmd
         Dim sjk As FileInfo
         Dim c
         Dim dqljdx%
-        Dim zsl%, nSl%
+        Dim nSl%
         ' -1 means no movement. Timer1_Tick skips any negative code.
         nYdcs1 = -1 : nYdcs2 = -1     '初始化图像移动参数
         cYxName = Nothing
@@ -1282,9 +1277,7 @@ Public Class ForQcmd
     End Sub
 
     Private Sub LabelYx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelYx.Click
-        Dim myztbq$
-        myztbq = LabelYx.Text
-        If myztbq = "音效开" Then
+        If LabelYx.Text = "音效开" Then
             LabelYx.Text = "音效关"
             LabelYx.ForeColor = Color.Black
             AMPlayer.URL = Nothing
