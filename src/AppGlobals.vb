@@ -467,7 +467,7 @@ Module AppGlobals
     ''' <summary>
     ''' n2 is ignored.
     ''' </summary>
-    Public Function zfRight(ByVal c1 As String, ByVal n1 As Integer, ByVal n2 As Integer) As String
+    Public Function RightSubstring(ByVal c1 As String, ByVal n1 As Integer, ByVal n2 As Integer) As String
         Return Right(c1, n1)
     End Function
     Public Function TextLength(ByVal c1 As String) As Integer

@@ -1072,7 +1072,7 @@ Public Class ForQcmd
     ''' <summary>
     ''' Closing the form runs the same cleanup as the exit button.
     ''' </summary>
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub ForQcmd_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ButtonTc_Click(sender, e)
     End Sub
 
