@@ -12,10 +12,10 @@ Public Class ExitTests
     End Function
 
     ''' <summary>
-    ''' The X windows named 退出 on this display.
+    ''' The shown X windows named 退出 on this display.
     ''' </summary>
     Private Shared Function ExitButtons() As String()
-        Dim shell As Object = Start("bash", "-c ""for w in $(xdotool search --name .); do [ \""$(xdotool getwindowname $w)\"" = 退出 ] && echo $w; done""")
+        Dim shell As Object = Start("bash", "-c ""for w in $(xdotool search --onlyvisible --name .); do [ \""$(xdotool getwindowname $w)\"" = 退出 ] && echo $w; done""")
         Return shell.StandardOutput.ReadToEnd().Split(New Char() {ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
